@@ -93,7 +93,7 @@ Public Class GatewayStub
             Catch ex As Exception
                 Response.StatusCode = 500
                 Reply = "<soap:Fault><faultcode>soap:Client</faultcode><faultstring>" &
-                    Security.SecurityElement.Escape(ex.Message) & "</faultstring></soap:Fault>"
+                    Security.SecurityElement.Escape(ex.Message) & "</faultstring><detail /></soap:Fault>"
             End Try
         End SyncLock
         Dim Bytes() As Byte = Text.Encoding.UTF8.GetBytes("<?xml version=""1.0"" encoding=""utf-8""?>" &
