@@ -639,8 +639,7 @@ Public Class ASPSMSNET
             .URLDeliveryNotification = mURLDeliveryNotification
             .URLNonDeliveryNotification = mURLNonDeliveryNotification
             .XSer = mXSer
-            Dim CountEmailMessages As Integer = mMessageWaitingIndicationSettings.CountEmailMessages
-            .MessageWaitingIndicationSettings.CountEmailMessages = CountEmailMessages
+            .MessageWaitingIndicationSettings.CountEmailMessages = mMessageWaitingIndicationSettings.CountEmailMessages
             .MessageWaitingIndicationSettings.CountFaxMessages = mMessageWaitingIndicationSettings.CountFaxMessages
             .MessageWaitingIndicationSettings.CountOtherMessages = mMessageWaitingIndicationSettings.CountOtherMessages
             .MessageWaitingIndicationSettings.CountVoiceMessages = mMessageWaitingIndicationSettings.CountVoiceMessages
